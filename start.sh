@@ -1,0 +1,15 @@
+#!/bin/bash
+# Starts one program with what it needs: ./start.sh CustomCollection
+set -e
+root="$(cd "$(dirname "$0")" && pwd)"
+pids=()
+trap 'kill "${pids[@]}" 2>/dev/null || true' EXIT
+if [ -z "$DISPLAY" ]; then
+  Xvfb :98 -screen 0 1024x768x24 >/dev/null 2>&1 & pids+=($!)
+  export DISPLAY=:98
+fi
+case "$1" in
+  CustomCollection)
+    MONO_TRACE_LISTENER=Console.Out mono "$root/out/CustomCollection/CustomCollection.exe" ;;
+  *) echo "usage: $0 CustomCollection"; exit 2 ;;
+esac

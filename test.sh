@@ -1,0 +1,11 @@
+#!/bin/bash
+# Builds every project and runs every test. Starts what the tests need (Xvfb for the windows,
+# the stand-ins from stubs/) and stops it again when done.
+set -e
+cd "$(dirname "$0")"
+pids=()
+trap 'kill "${pids[@]}" 2>/dev/null || true' EXIT
+Xvfb :97 -screen 0 1024x768x24 >/dev/null 2>&1 & pids+=($!)
+export DISPLAY=:97
+dotnet build All.slnx
+dotnet test All.slnx --no-build
