@@ -11,5 +11,8 @@ fi
 case "$1" in
   CustomCollection)
     MONO_TRACE_LISTENER=Console.Out mono "$root/out/CustomCollection/CustomCollection.exe" ;;
-  *) echo "usage: $0 CustomCollection"; exit 2 ;;
+  ExpenseApplication)
+    # The working folder is the exe's; PartsPath (parts/) is the folder the parts are deployed to.
+    cd "$root/out/ExpenseApplication" && mono ExpenseApplication.exe "${2:-ExpenseApplication.EmployeeRoleControl}" ;;
+  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE]"; exit 2 ;;
 esac

@@ -11,6 +11,8 @@ namespace ExpenseApplication {
 	public class Form1 : Form, IExpenseForm {
 		#region "Controls"
 		private MainMenu mainMenu1;
+		private MenuItem menuItem1;
+		private MenuItem menuItem2;
 		private Panel ButtonPanel;
 		private Panel EntityPanel;
 		private Label m_Header;
@@ -38,10 +40,30 @@ namespace ExpenseApplication {
 		}
 		private void InitializeComponent() {
 			this.mainMenu1 = new System.Windows.Forms.MainMenu();
+			this.menuItem1 = new System.Windows.Forms.MenuItem();
+			this.menuItem2 = new System.Windows.Forms.MenuItem();
 			this.ButtonPanel = new System.Windows.Forms.Panel();
 			this.EntityPanel = new System.Windows.Forms.Panel();
 			this.m_Header = new System.Windows.Forms.Label();
 			this.SuspendLayout();
+			// 
+			// mainMenu1
+			// 
+			this.mainMenu1.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+																					  this.menuItem1});
+			// 
+			// menuItem1
+			// 
+			this.menuItem1.Index = 0;
+			this.menuItem1.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+																					  this.menuItem2});
+			this.menuItem1.Text = "File";
+			// 
+			// menuItem2
+			// 
+			this.menuItem2.Index = 0;
+			this.menuItem2.Text = "Exit";
+			this.menuItem2.Click += new System.EventHandler(this.menuItem2_Click);
 			// 
 			// ButtonPanel
 			// 
@@ -119,6 +141,7 @@ namespace ExpenseApplication {
 			m_CurrentPanel.Width = EntityPanel.Width;
 			m_CurrentPanel.Height = EntityPanel.Height;
 			m_CurrentPanel.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right);
+			((IPanel)m_CurrentPanel).Loaded(this);
 			return m_CurrentPanel;
 		}
 		private Control LoadControl(string TypeName) {

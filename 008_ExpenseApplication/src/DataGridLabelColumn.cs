@@ -84,6 +84,11 @@ namespace ExpenseApplication {
 			Paint(g, bounds, source, rowNum, false);
 		}
 		
+		// Mono's DataGrid paints cells through this overload, whose base draws nothing there.
+		protected override void Paint(Graphics g, Rectangle bounds, CurrencyManager source, int rowNum, Brush backBrush, Brush foreBrush, bool alignToRight) {
+			Paint(g, bounds, source, rowNum, alignToRight);
+		}
+		
 		protected override void Paint(Graphics g, Rectangle bounds, CurrencyManager source, int rowNum, bool alignToRight) {
 			Brush b = new SolidBrush( m_Label.BackColor );
 			try {

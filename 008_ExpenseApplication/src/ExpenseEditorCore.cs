@@ -8,8 +8,6 @@ using System.Data;
 using System.Windows.Forms;
 
 
-using ApplicationCore.Data;
-using DataGridTableStyleCore;
 
 using ExpenseApplication;
 
@@ -75,6 +73,7 @@ namespace ExpenseApplication
 			this.m_ExpenseEditor.Name = "m_ExpenseEditor";
 			this.m_ExpenseEditor.Size = new System.Drawing.Size(664, 168);
 			this.m_ExpenseEditor.TabIndex = 14;
+			this.m_ExpenseEditor.CurrentCellChanged += new System.EventHandler(this.m_ExpenseEditor_CurrentCellChanged);
 			// 
 			// ExpenseEditorCore
 			// 
@@ -134,6 +133,8 @@ namespace ExpenseApplication
 		{
          m_ExpenseEditor.AcceptChanges();
          CalculateTotal();
+         // Mono's grid repaints only the edited cell; the row's Total changed with it.
+         m_ExpenseEditor.Invalidate();
 		}
 
 		private void ExpenseEditorCore_Resize(object sender, System.EventArgs e)

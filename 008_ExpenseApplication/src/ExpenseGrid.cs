@@ -80,12 +80,16 @@ namespace ExpenseApplication
 				return list;
 			}
 			// Appends rows and never clears existing ones, so assigning twice duplicates data.
+			// The rows are loaded unbound: Mono's DataGrid loses its
+			// current cell when a shown, empty grid is told of rows one at a time.
 			set {
+				this.DataSource = null;
 				foreach( object [] o in value ) {
 					DataRow dr = m_DataTable.NewRow();
 					dr.ItemArray = o;
 					m_DataTable.Rows.Add( dr );
 				}
+				this.DataSource = m_DataView;
 			}
 		}
 

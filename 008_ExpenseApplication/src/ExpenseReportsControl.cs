@@ -4,9 +4,6 @@ using System.Collections;
 using System.ComponentModel;
 using System.Windows.Forms;
 
-using ApplicationCore.Data;
-
-using DataGridTableStyleCore;
 
 #endregion
 
