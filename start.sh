@@ -14,5 +14,7 @@ case "$1" in
   ExpenseApplication)
     # The working folder is the exe's; PartsPath (parts/) is the folder the parts are deployed to.
     cd "$root/out/ExpenseApplication" && mono ExpenseApplication.exe "${2:-ExpenseApplication.EmployeeRoleControl}" ;;
-  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE]"; exit 2 ;;
+  topFive)
+    mono "$root/out/topFive/topFive.exe" "${2:-evaluate}" ;;
+  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE] | topFive [FORM]"; exit 2 ;;
 esac

@@ -15,19 +15,19 @@ Public Class evaluate
 
     End Sub
 
-    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         form2Registry()
         Me.Hide()
 
     End Sub
 
-    Private Sub cmdCreditScoring_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdCreditScoring_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCreditScoring.Click
         Dim frmCreditScoring As New creditScoring
 
         frmCreditScoring.ShowDialog()
     End Sub
 
-    Private Sub cmdEvaluate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdEvaluate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEvaluate.Click
         Try
             lblExpressionValue.Text = utilities.utilities.evaluate(txtExpression.Text)
         Catch
@@ -36,15 +36,15 @@ Public Class evaluate
         End Try
     End Sub
 
-    Private Sub cmdForm2Registry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdForm2Registry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdForm2Registry.Click
         form2Registry()
     End Sub
 
-    Private Sub cmdRegistry2Form_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdRegistry2Form_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRegistry2Form.Click
         registry2Form()
     End Sub
 
-    Private Sub evaluate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub evaluate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Width ends 16 pixels past the Credit Scoring button, the rightmost control: 368 + 112 +
         ' 16 = 496.
         Me.Width = cmdCreditScoring.Location.X + cmdCreditScoring.Size.Width + 16
