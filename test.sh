@@ -8,4 +8,5 @@ trap 'kill "${pids[@]}" 2>/dev/null || true' EXIT
 Xvfb :97 -screen 0 1024x768x24 >/dev/null 2>&1 & pids+=($!)
 export DISPLAY=:97
 dotnet build All.slnx
+pids+=($(stubs/SqlServer/start.sh))
 dotnet test All.slnx --no-build
