@@ -36,6 +36,8 @@ Public Class FormTests
     Public Sub Object2StringConvertsTheValueAndKeepsPreviousValues()
         Dim frm As New object2String
         frm.Show()
+        frm.chkOptionsDeco.Checked = False
+        frm.chkValueObjectVerify.Checked = False
         frm.txtValueObject.Text = """Quote string with blanks"""
         frm.cmdObject2String.PerformClick()
         Assert.Equal("""Quote string with blanks""", frm.txtValueObject.Text)

@@ -21,7 +21,7 @@ Public Class UtilitiesTests
         Dim objRandom As New Random(7)
         For Each strStyle As String In STYLES
             For INTcase As Integer = 1 To 300
-                Dim strIn As String = randomString(objRandom, IIf(strStyle = "C", 255, 16000))
+                Dim strIn As String = randomString(objRandom, If(strStyle = "C", 255, 16000))
                 For Each booBlanks As Boolean In {False, True}
                     Dim strShown As String = utilities.utilities.string2Display(strIn, strStyle, booBlanks, INTcase Mod 10 = 0)
                     Assert.Equal(strIn, utilities.utilities.display2String(strShown, strStyle, False))
@@ -62,7 +62,7 @@ Public Class UtilitiesTests
     Private Shared Function randomString(ByVal objRandom As Random, ByVal intMaxCode As Integer) As String
         Dim OBJbuilder As New System.Text.StringBuilder
         For INTindex As Integer = 1 To objRandom.Next(0, 65)
-            OBJbuilder.Append(ChrW(IIf(objRandom.NextDouble() < 0.7, objRandom.Next(32, 127), objRandom.Next(0, intMaxCode + 1))))
+            OBJbuilder.Append(ChrW(If(objRandom.NextDouble() < 0.7, objRandom.Next(32, 127), objRandom.Next(0, intMaxCode + 1))))
         Next
         Return OBJbuilder.ToString()
     End Function

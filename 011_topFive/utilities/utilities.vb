@@ -175,7 +175,7 @@ Public Class utilities
     ''' own name when empty): the count, then each item.
     ''' </summary>
     Public Shared Sub listBox2Registry(ByVal lstBox As ListBox, ByVal strName As String, ByVal strSection As String)
-        Dim strKey As String = IIf(strName = "", lstBox.Name, strName)
+        Dim strKey As String = If(strName = "", lstBox.Name, strName)
         Dim INTindex As Integer
         SaveSetting(Application.ProductName, strSection, strKey & ".Count", CStr(lstBox.Items.Count))
         For INTindex = 0 To lstBox.Items.Count - 1
@@ -185,7 +185,7 @@ Public Class utilities
 
     ''' <summary>Reads back what listBox2Registry saved, clearing the list box first when asked.</summary>
     Public Shared Sub registry2ListBox(ByVal lstBox As ListBox, ByVal strName As String, ByVal strSection As String, ByVal booClear As Boolean)
-        Dim strKey As String = IIf(strName = "", lstBox.Name, strName)
+        Dim strKey As String = If(strName = "", lstBox.Name, strName)
         Dim INTindex As Integer
         If booClear Then lstBox.Items.Clear()
         For INTindex = 0 To CInt(GetSetting(Application.ProductName, strSection, strKey & ".Count", "0")) - 1
@@ -203,7 +203,7 @@ Public Class utilities
         Dim OBJout As New StringBuilder
         Dim booInRun As Boolean
         Dim booPlain As Boolean
-        Dim strJoin As String = IIf(strStyle = "VBExpressionCondensed", "&", " & ")
+        Dim strJoin As String = If(strStyle = "VBExpressionCondensed", "&", " & ")
         For Each chrChar As Char In strText
             booPlain = Not booConvertAll AndAlso ((chrChar > " "c AndAlso chrChar <= "~"c) OrElse (chrChar = " "c AndAlso Not booConvertBlanks))
             Select Case strStyle
@@ -224,10 +224,10 @@ Public Class utilities
                     End If
                 Case "VBExpression", "VBExpressionCondensed"
                     If booPlain Then
-                        If Not booInRun Then OBJout.Append(IIf(OBJout.Length = 0, "", strJoin) & """")
-                        OBJout.Append(IIf(chrChar = """"c, """""", chrChar))
+                        If Not booInRun Then OBJout.Append(If(OBJout.Length = 0, "", strJoin) & """")
+                        OBJout.Append(If(chrChar = """"c, """""", chrChar))
                     Else
-                        OBJout.Append(IIf(booInRun, """", "") & IIf(OBJout.Length = 0, "", strJoin) & "ChrW(" & AscW(chrChar) & ")")
+                        OBJout.Append(If(booInRun, """", "") & If(OBJout.Length = 0, "", strJoin) & "ChrW(" & AscW(chrChar) & ")")
                     End If
                     booInRun = booPlain
                 Case Else
@@ -253,16 +253,16 @@ Public Class utilities
         Dim strVB As String = vbExpression2String(strText)
         If strStyle = "Determine" Then
             If strVB IsNot Nothing Then Return strVB
-            strStyle = IIf(strText.Contains("&#"), "XML", "C")
+            strStyle = If(strText.Contains("&#"), "XML", "C")
         End If
         Select Case strStyle
             Case "VBExpression", "VBExpressionCondensed"
                 If strVB Is Nothing Then Throw New ArgumentException("Not a Visual Basic expression of quoted strings and ChrW: " & strText)
                 Return strVB
             Case "C"
-                strEscape = IIf(booAllowVariable, "\G\\(\\|x[0-9A-Fa-f]{1,2})", "\G\\(\\|x[0-9A-Fa-f]{2})")
+                strEscape = If(booAllowVariable, "\G\\(\\|x[0-9A-Fa-f]{1,2})", "\G\\(\\|x[0-9A-Fa-f]{2})")
             Case "XML"
-                strEscape = IIf(booAllowVariable, "\G&#(x[0-9A-Fa-f]+|[0-9]+);", "\G&#(x[0-9A-Fa-f]{4});")
+                strEscape = If(booAllowVariable, "\G&#(x[0-9A-Fa-f]+|[0-9]+);", "\G&#(x[0-9A-Fa-f]{4});")
             Case Else
                 Throw New ArgumentException("Unknown display style " & strStyle)
         End Select
