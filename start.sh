@@ -14,7 +14,13 @@ case "$1" in
   ExpenseApplication)
     # The working folder is the exe's; PartsPath (parts/) is the folder the parts are deployed to.
     cd "$root/out/ExpenseApplication" && mono ExpenseApplication.exe "${2:-ExpenseApplication.EmployeeRoleControl}" ;;
+  main)
+    # The DBXML console: its Trusted_Connection sign-in gets a Kerberos ticket from the local
+    # realm, and SQL Server is the stand-in.
+    pids+=($("$root/stubs/SqlServer/start.sh"))
+    source "$root/stubs/kerberos/start.sh" && pids+=($KDC_PID)
+    mono "$root/out/main/main.exe" ;;
   topFive)
     mono "$root/out/topFive/topFive.exe" "${2:-evaluate}" ;;
-  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE] | topFive [FORM]"; exit 2 ;;
+  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE] | main | topFive [FORM]"; exit 2 ;;
 esac

@@ -9,4 +9,5 @@ Xvfb :97 -screen 0 1024x768x24 >/dev/null 2>&1 & pids+=($!)
 export DISPLAY=:97
 dotnet build All.slnx
 pids+=($(stubs/SqlServer/start.sh))
+source stubs/kerberos/start.sh && pids+=($KDC_PID)
 dotnet test All.slnx --no-build

@@ -4,7 +4,7 @@
 # process id.
 set -e
 root="$(cd "$(dirname "$0")/../.." && pwd)"
-dotnet build "$root/stubs/SqlServer/SqlServer.csproj" -nologo -v q >&2
+dotnet build "$root/stubs/SqlServer/SqlServer.csproj" -nologo -v q -clp:NoSummary >&2
 dotnet "$root/out/SqlServer/SqlServer.dll" "$root/003_part/northwind.sql" >"${TMPDIR:-/tmp}/sqlserver-standin.log" 2>&1 &
 pid=$!
 for i in $(seq 1 150); do
