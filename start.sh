@@ -20,7 +20,13 @@ case "$1" in
     pids+=($("$root/stubs/SqlServer/start.sh"))
     source "$root/stubs/kerberos/start.sh" && pids+=($KDC_PID)
     mono "$root/out/main/main.exe" ;;
+  SqlXmlTestClient)
+    # The web client at http://127.0.0.1:8090/WebForm1.aspx, until Ctrl-C.
+    pids+=($("$root/stubs/SqlServer/start.sh"))
+    pids+=($("$root/009_SqlXmlTestClient/host/start.sh"))
+    echo "serving http://127.0.0.1:8090/WebForm1.aspx?QueryType=ADO&CustomerID=ALFKI - Ctrl-C ends it"
+    wait ;;
   topFive)
     mono "$root/out/topFive/topFive.exe" "${2:-evaluate}" ;;
-  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE] | main | topFive [FORM]"; exit 2 ;;
+  *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE] | main | SqlXmlTestClient | topFive [FORM]"; exit 2 ;;
 esac

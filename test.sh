@@ -10,4 +10,5 @@ export DISPLAY=:97
 dotnet build All.slnx
 pids+=($(stubs/SqlServer/start.sh))
 source stubs/kerberos/start.sh && pids+=($KDC_PID)
+pids+=($(009_SqlXmlTestClient/host/start.sh))
 dotnet test All.slnx --no-build
