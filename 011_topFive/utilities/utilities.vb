@@ -66,13 +66,11 @@ Public Class utilities
         Dim dblValue As Double
         Dim datValue As Date
         If strTrimmed = "Nothing" Then Return Nothing
-        If strTrimmed.Length >= 2 AndAlso strTrimmed.StartsWith("""") Then
-            If strTrimmed.EndsWith("""") AndAlso isQuoted(strTrimmed) Then
-                Return unquote(strTrimmed)
-            ElseIf strTrimmed.EndsWith("""c") AndAlso isQuoted(strTrimmed.Substring(0, strTrimmed.Length - 1)) Then
-                Dim strChar As String = unquote(strTrimmed.Substring(0, strTrimmed.Length - 1))
-                If strChar.Length = 1 Then Return strChar.Chars(0)
-            End If
+        If isQuoted(strTrimmed) Then
+            Return unquote(strTrimmed)
+        ElseIf strTrimmed.EndsWith("""c") AndAlso isQuoted(strTrimmed.Substring(0, strTrimmed.Length - 1)) Then
+            Dim strChar As String = unquote(strTrimmed.Substring(0, strTrimmed.Length - 1))
+            If strChar.Length = 1 Then Return strChar.Chars(0)
         End If
         If strTrimmed.Length >= 2 AndAlso strTrimmed.StartsWith("#") AndAlso strTrimmed.EndsWith("#") _
            AndAlso Date.TryParse(strTrimmed.Substring(1, strTrimmed.Length - 2), CultureInfo.InvariantCulture, DateTimeStyles.None, datValue) Then
@@ -250,13 +248,15 @@ Public Class utilities
         Dim INTindex As Integer
         Dim objMatch As System.Text.RegularExpressions.Match
         Dim strEscape As String
-        Dim strVB As String = vbExpression2String(strText)
+        Dim strVB As String
         If strStyle = "Determine" Then
+            strVB = vbExpression2String(strText)
             If strVB IsNot Nothing Then Return strVB
             strStyle = If(strText.Contains("&#"), "XML", "C")
         End If
         Select Case strStyle
             Case "VBExpression", "VBExpressionCondensed"
+                strVB = vbExpression2String(strText)
                 If strVB Is Nothing Then Throw New ArgumentException("Not a Visual Basic expression of quoted strings and ChrW: " & strText)
                 Return strVB
             Case "C"
@@ -266,8 +266,9 @@ Public Class utilities
             Case Else
                 Throw New ArgumentException("Unknown display style " & strStyle)
         End Select
+        Dim objEscape As New System.Text.RegularExpressions.Regex(strEscape)
         Do While INTindex < strText.Length
-            objMatch = New System.Text.RegularExpressions.Regex(strEscape).Match(strText, INTindex)
+            objMatch = objEscape.Match(strText, INTindex)
             If Not objMatch.Success Then
                 OBJout.Append(strText.Chars(INTindex))
                 INTindex += 1
