@@ -17,10 +17,10 @@ Public Class object2String
     Const STRESS_TEST_COUNT As Integer = 1000
     Const MAX_TEST_STRING_LENGTH As Integer = 64
 
-    Private OBJobject2StringTestObject As object2StringTestObject
-    Private OBJstringBuilderTestObject As System.Text.StringBuilder
+    Private OBJobject2StringTestObject As New object2StringTestObject
+    Private OBJstringBuilderTestObject As New System.Text.StringBuilder
 
-    Private OBJregExTestObject As System.Text.RegularExpressions.Regex
+    Private OBJregExTestObject As New System.Text.RegularExpressions.Regex(commonRegularExpressions.FindNumber)
 
     Private OBJutilities As utilities.utilities
 

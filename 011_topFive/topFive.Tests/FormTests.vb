@@ -47,6 +47,8 @@ Public Class FormTests
         Assert.Equal("System.Int32(42)", frm.txtValueObject.Text)
         frm.lstPreviousValues.SelectedIndex = frm.lstPreviousValues.Items.IndexOf("42")
         Assert.Equal("42", frm.txtValueObject.Text)
+        frm.lstReferenceObjects.SelectedIndex = frm.lstReferenceObjects.Items.IndexOf("object2StringTest")
+        Assert.Equal("topFive.object2String+object2StringTestObject(ToString value)", frm.txtValueObject.Text)
         frm.cmdForm2Registry.PerformClick()
         frm.lstPreviousValues.Items.Clear()
         frm.chkOptionsDeco.Checked = False
