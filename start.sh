@@ -25,7 +25,7 @@ case "$1" in
     pids+=($("$root/stubs/SqlServer/start.sh"))
     pids+=($("$root/009_SqlXmlTestClient/host/start.sh"))
     echo "serving http://127.0.0.1:8090/WebForm1.aspx?QueryType=ADO&CustomerID=ALFKI - Ctrl-C ends it"
-    wait ;;
+    tail --pid="${pids[-1]}" -f /dev/null ;;
   topFive)
     mono "$root/out/topFive/topFive.exe" "${2:-evaluate}" ;;
   *) echo "usage: $0 CustomCollection | ExpenseApplication [ROLE TYPE] | main | SqlXmlTestClient | topFive [FORM]"; exit 2 ;;
