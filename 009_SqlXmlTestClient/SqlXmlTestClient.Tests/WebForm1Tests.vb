@@ -19,8 +19,8 @@ Public Class WebForm1Tests
         Assert.Contains("<CompanyName>Alfreds Futterkiste</CompanyName>", Fetch("QueryType=ADO&CustomerID=ALFKI", strType))
         Assert.StartsWith("text/XML", strType)
         Assert.StartsWith("<row CustomerID=""ALFKI""", Fetch("QueryType=DR&CustomerID=ALFKI", strType))
-        For Each strSide As String In {"true", "false"}
-            Assert.StartsWith("<Customers><row CustomerID=""ALFKI""", Fetch("QueryType=SqlXML&CustomerID=ALFKI&ClientSide=" & strSide, strType))
+        For Each strSide As String In {"&ClientSide=true", "&ClientSide=false", ""}
+            Assert.StartsWith("<Customers><row CustomerID=""ALFKI""", Fetch("QueryType=SqlXML&CustomerID=ALFKI" & strSide, strType))
         Next
     End Sub
 

@@ -24,9 +24,9 @@ Public Class WebForm1
 
         strID = Request.QueryString("CustomerID")
         strXml = Request.QueryString("QueryType")
-        ' The ADO and DR branches get this SqlClient form. The SqlXML branch adds an OLE DB
-        ' provider to the front of this same string.
-        strConnect = "server=localhost;uid=sa;pwd=;database=northwind"
+        ' The ADO and DR branches get this SqlClient form, from the site's Web.config. The SqlXML
+        ' branch adds an OLE DB provider to the front of this same string.
+        strConnect = System.Configuration.ConfigurationManager.ConnectionStrings("northwind").ConnectionString
 
         ' Any other QueryType, including none, falls to the option list. That list is sent without
         ' the XML content type.
@@ -41,8 +41,8 @@ Public Class WebForm1
                 Response.ContentType = "text/XML"
                 strConnect = "Provider=SQLOLEDB;" & strConnect
                 ' CBool takes True/False text or a number, where 0 is False. Any other text
-                ' throws.
-                blnClientSide = CBool(Request.QueryString("ClientSide"))
+                ' throws; without ClientSide the XML is made on the client side.
+                If Request.QueryString("ClientSide") IsNot Nothing Then blnClientSide = CBool(Request.QueryString("ClientSide"))
                 Response.Write(Shark.ExecuteSqlXmlSelect(strID, strConnect, blnClientSide))
                 Exit Select
             Case Else
