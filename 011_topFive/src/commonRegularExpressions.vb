@@ -27,16 +27,15 @@ Friend Class commonRegularExpressions
     ''' A lone "x" matches, and "x12345" yields only "x1234".
     ''' </summary>
     Private Const REGEX_FIND_USA_PHONE_EXTENSION As String = "((x|X)[0123456789]{0,4}){0,1}"
-    Private Const REGEX_FIND_USA_PHONE_SUFFIX As String = "([0123456789]){3}"
+    Private Const REGEX_FIND_USA_PHONE_SUFFIX As String = "([0123456789]){4}"
     ''' <summary>
-    ''' The top-level | operators split this into four separate alternatives rather than one
-    ''' sequence: area code with up to two spaces, a slash, a dash and exchange, or a dash and
-    ''' exchange with an optional extension.
+    ''' One sequence: area code, then up to two spaces, a slash or a dash, exchange, then up to two
+    ''' spaces or a dash, suffix, and an optional extension after up to two spaces.
     ''' </summary>
-    Private Const REGEX_FIND_USA_PHONE As String = REGEX_FIND_USA_PHONE_AREACODE + "[ ]{0,2}|" + _
+    Private Const REGEX_FIND_USA_PHONE As String = REGEX_FIND_USA_PHONE_AREACODE + "([ ]{0,2}|" + _
                                                    "\/|" + _
-                                                   "\-" + REGEX_FIND_USA_PHONE_EXCHANGE + "[ ]{0,2}|" + _
-                                                   "\-" + REGEX_FIND_USA_PHONE_EXCHANGE + "[ ]{0,2}" + _
+                                                   "\-)" + REGEX_FIND_USA_PHONE_EXCHANGE + "([ ]{0,2}|" + _
+                                                   "\-)" + REGEX_FIND_USA_PHONE_SUFFIX + "[ ]{0,2}" + _
                                                        REGEX_FIND_USA_PHONE_EXTENSION
     ''' <summary>
     ''' Each dash is optional on its own, so "123-456789" matches as well. The pattern is unanchored
@@ -126,7 +125,7 @@ Friend Class commonRegularExpressions
     ''' USA phone. Follows (300) 301-5551 x1234
     ''' </summary>
     ''' <remarks>
-    ''' [areacode] [spaces] || / || - exchange [spaces] || - exchange [spaces] [extension]
+    ''' [areacode] ([spaces] || / || -) exchange ([spaces] || -) suffix [spaces] [extension]
     ''' </remarks>
     Public Shared ReadOnly Property FindUSAphone() As String
         Get
@@ -171,10 +170,10 @@ Friend Class commonRegularExpressions
     End Property
 
     ''' <summary>
-    ''' USA phone three digit suffix.
+    ''' USA phone four digit suffix.
     ''' </summary>
     ''' <remarks>
-    ''' ([digit] [digit] digit)
+    ''' ([digit] [digit] [digit] digit)
     ''' </remarks>
     Public Shared ReadOnly Property FindUSAphoneSuffix() As String
         Get

@@ -84,6 +84,7 @@ Public Class FormTests
     Public Sub CommonRegularExpressionsFindWhatTheySay()
         Assert.True(Regex.IsMatch("ssn 123-45-6789", commonRegularExpressions.FindUSAsocialSecurity))
         Assert.True(Regex.IsMatch("123456789", commonRegularExpressions.FindUSAsocialSecurity))
+        Assert.Equal("(300) 301-5551 x1234", Regex.Match("call (300) 301-5551 x1234 today", commonRegularExpressions.FindUSAphone).Value)
         Assert.True(Regex.IsMatch("-42", commonRegularExpressions.Number))
         Assert.False(Regex.IsMatch("3.14", commonRegularExpressions.Number))
         Dim colFound = Regex.Matches("""a""""b""", commonRegularExpressions.VBstring)
