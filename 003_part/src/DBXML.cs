@@ -66,9 +66,11 @@ public class DBXML
         // SqlXml binds "?" placeholders by position, so this parameter fills the only one.
         SqlXmlParameter param = SqlXmlCmd.CreateParameter();
         param.Value = CustomerID;
-        XmlReader xr = SqlXmlCmd.ExecuteXmlReader();
-        XmlDocument xd = new XmlDocument();
-        xd.Load(xr);
-        return xd.OuterXml;
+        using (XmlReader xr = SqlXmlCmd.ExecuteXmlReader())
+        {
+            XmlDocument xd = new XmlDocument();
+            xd.Load(xr);
+            return xd.OuterXml;
+        }
     }
 }
