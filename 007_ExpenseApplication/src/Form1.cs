@@ -135,7 +135,7 @@ namespace ExpenseApplication {
 			((IRoleController)m_RoleController).Loaded(this);
 		}
 		public Control LoadPanel(string TypeName) {
-			if (m_CurrentPanel != null) EntityPanel.Controls.Clear();
+			if (m_CurrentPanel != null) { EntityPanel.Controls.Clear(); m_CurrentPanel.Dispose(); }
 			m_CurrentPanel = LoadControl(TypeName);
 			EntityPanel.Controls.Add(m_CurrentPanel);
 			m_CurrentPanel.Width = EntityPanel.Width;
