@@ -21,9 +21,9 @@ public class main
         long tEnd = 0;
         string input = "";
         int selection = 0;
-        bool RUN_PRIMARY_TEST = true;
+        bool clientSide = true;
 		DBXML dbxml = new DBXML();
-		string godeaux = "GEWIN";
+		string customerID = "GEWIN";
         try
         {
             while(true)
@@ -39,17 +39,17 @@ public class main
 				{
 					case 1:
 						tStart = DateTime.Now.Ticks;
-						retVal = dbxml.ExecuteADONetSelect(godeaux, constring);
+						retVal = dbxml.ExecuteADONetSelect(customerID, constring);
 						tEnd = DateTime.Now.Ticks;							
 						break;
 					case 2:
 						tStart = DateTime.Now.Ticks;
-						retVal = dbxml.ExecuteSqlDataReaderSelect(godeaux, constring);
+						retVal = dbxml.ExecuteSqlDataReaderSelect(customerID, constring);
 						tEnd = DateTime.Now.Ticks;							
 						break;
 					case 3:
 						tStart = DateTime.Now.Ticks;
-						retVal = dbxml.ExecuteSqlXmlSelect(godeaux, sqlConString, RUN_PRIMARY_TEST);
+						retVal = dbxml.ExecuteSqlXmlSelect(customerID, sqlConString, clientSide);
 						tEnd = DateTime.Now.Ticks;	
 						break;
 					default:
