@@ -18,32 +18,32 @@ Public Class WebForm1
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strID As String = ""
         Dim strConnect As String = ""
-        Dim strXml As String = ""
+        Dim strQueryType As String = ""
         Dim blnClientSide As Boolean = True
-        Dim Shark As New DBXML()
+        Dim objDBXML As New DBXML()
 
         strID = Request.QueryString("CustomerID")
-        strXml = Request.QueryString("QueryType")
+        strQueryType = Request.QueryString("QueryType")
         ' The ADO and DR branches get this SqlClient form, from the site's Web.config. The SqlXML
         ' branch adds an OLE DB provider to the front of this same string.
         strConnect = System.Configuration.ConfigurationManager.ConnectionStrings("northwind").ConnectionString
 
         ' Any other QueryType, including none, falls to the option list. That list is sent without
         ' the XML content type.
-        Select Case strXml
+        Select Case strQueryType
             Case "ADO"
                 Response.ContentType = "text/XML"
-                Response.Write(Shark.ExecuteADONetSelect(strID, strConnect))
+                Response.Write(objDBXML.ExecuteADONetSelect(strID, strConnect))
             Case "DR"
                 Response.ContentType = "text/XML"
-                Response.Write(Shark.ExecuteSqlDataReaderSelect(strID, strConnect))
+                Response.Write(objDBXML.ExecuteSqlDataReaderSelect(strID, strConnect))
             Case "SqlXML"
                 Response.ContentType = "text/XML"
                 strConnect = "Provider=SQLOLEDB;" & strConnect
                 ' CBool takes True/False text or a number, where 0 is False. Any other text
                 ' throws; without ClientSide the XML is made on the client side.
                 If Request.QueryString("ClientSide") IsNot Nothing Then blnClientSide = CBool(Request.QueryString("ClientSide"))
-                Response.Write(Shark.ExecuteSqlXmlSelect(strID, strConnect, blnClientSide))
+                Response.Write(objDBXML.ExecuteSqlXmlSelect(strID, strConnect, blnClientSide))
                 Exit Select
             Case Else
                 Response.Write("That is an invalid Query Type, use the following values:<br>")
