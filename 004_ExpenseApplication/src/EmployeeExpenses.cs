@@ -23,7 +23,7 @@ namespace ExpenseApplication
 
 		public void Loaded(IExpenseForm ExpenseForm)
 		{
-			m_ExpenseForm = (IExpenseForm)ExpenseForm;
+			m_ExpenseForm = ExpenseForm;
 		}
 
 		public ArrayList RowData

@@ -201,7 +201,7 @@ namespace ExpenseApplication
 			// Seven rows, one per day starting today; each holds a date string and ten cells, with
 			// DBNull marking an empty cell.
 			ArrayList rowdata = new ArrayList();
-			DBNull d = (DBNull) DBNull.Value;
+			DBNull d = DBNull.Value;
 			rowdata.Add(new object[] {DateTime.Now.AddDays(0).ToShortDateString(), d, d, "200.00", "12.00",d,"412.00","73.05","27.00", d,d});
 			rowdata.Add(new object[] {DateTime.Now.AddDays(1).ToShortDateString(), d, d, d, d,d,d,d,d,d,d});
 			rowdata.Add(new object[] {DateTime.Now.AddDays(2).ToShortDateString(), d, d, d, "123.22",d,d,d,d,"666.66",d});

@@ -131,7 +131,7 @@ namespace ExpenseApplication {
 			m_RoleController.Height = ButtonPanel.Height;
 			ButtonPanel.Controls.Add(m_RoleController);
 			// Sized to the panel first, then anchored so it follows later resizes.
-			m_RoleController.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right);
+			m_RoleController.Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right;
 			((IRoleController)m_RoleController).Loaded(this);
 		}
 		public Control LoadPanel(string TypeName) {
@@ -140,7 +140,7 @@ namespace ExpenseApplication {
 			EntityPanel.Controls.Add(m_CurrentPanel);
 			m_CurrentPanel.Width = EntityPanel.Width;
 			m_CurrentPanel.Height = EntityPanel.Height;
-			m_CurrentPanel.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right);
+			m_CurrentPanel.Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right;
 			((IPanel)m_CurrentPanel).Loaded(this);
 			return m_CurrentPanel;
 		}
@@ -153,7 +153,6 @@ namespace ExpenseApplication {
 			return (Control)Activator.CreateInstance(t);
 		}
 		private Assembly LoadAssembly(string Name) {
-			Assembly asm = null;
 			if (!File.Exists(Name)) {
 				// PartsPath is joined without a separator, so the setting must end with one; the
 				// copy lands in the working directory.
@@ -161,8 +160,7 @@ namespace ExpenseApplication {
 			} else if (AssemblyIsOld(Name)) {
 				MessageBox.Show("application update available");
 			}
-			asm = Assembly.LoadFrom(Name);
-			return asm;
+			return Assembly.LoadFrom(Name);
 		}
 		private bool AssemblyIsOld(string Name) {
 			DateTime Devel = File.GetLastWriteTime(Name);
