@@ -82,7 +82,7 @@ namespace ExpenseApplication
 			this.Name = "ExpenseEditorCore";
 			this.Size = new System.Drawing.Size(664, 168);
 			this.Resize += new System.EventHandler(this.ExpenseEditorCore_Resize);
-			this.Load += new System.EventHandler(this.EmployeeExpenses_Load);
+			this.Load += new System.EventHandler(this.ExpenseEditorCore_Load);
 			((System.ComponentModel.ISupportInitialize)(this.m_ExpenseEditor)).EndInit();
 			this.ResumeLayout(false);
 
@@ -150,7 +150,7 @@ namespace ExpenseApplication
          }
       }
 
-		private void EmployeeExpenses_Load(object sender, System.EventArgs e)
+		private void ExpenseEditorCore_Load(object sender, System.EventArgs e)
 		{
 		
 		}

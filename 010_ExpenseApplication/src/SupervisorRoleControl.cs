@@ -44,7 +44,6 @@ namespace ExpenseApplication
 			// employees.
 			c.HideEmployeeColumn(false);
 			ArrayList rows = new ArrayList();
-			DBNull nulling = DBNull.Value;
 
 			// Each row is six values in the selector's column order; rows are not sorted by date
 			// or name.
@@ -126,7 +125,7 @@ namespace ExpenseApplication
 																		  this.Logout});
 			this.Name = "SupervisorRoleControl";
 			this.Size = new System.Drawing.Size(80, 440);
-			this.Resize += new System.EventHandler(this.EmployeeControl_Resize);
+			this.Resize += new System.EventHandler(this.SupervisorRoleControl_Resize);
 			this.ResumeLayout(false);
 
 		}
@@ -134,7 +133,7 @@ namespace ExpenseApplication
 
 
 
-		private void EmployeeControl_Resize(object sender, System.EventArgs e)
+		private void SupervisorRoleControl_Resize(object sender, System.EventArgs e)
 		{
 			Point p = new Point(0,0);
 			// Stacking order is the m_Buttons order, not the designer locations.
