@@ -148,12 +148,12 @@ Public Class string2Display
         Dim sizTemp As New System.Drawing.Size(0, Me.lblProgressBar.Size.Height)
         Dim datBegin As New Date
         datBegin = Now()
-        For i = 1 To 1000
+        For i = 1 To STRESS_TEST_COUNT
             Me.lblStatus.Text = "Stress test at test " & CStr(i) & _
                 " of " & CStr(STRESS_TEST_COUNT) & ": " & _
-                CStr(Math.Round(CDbl(i / 1000 * 100), 2)) & "% complete"
+                CStr(Math.Round(i / STRESS_TEST_COUNT * 100, 2)) & "% complete"
             Me.lblStatus.Refresh()
-            sizTemp.Width = CInt(utilities.utilities.histogram(CDbl(i), 0, CDbl(Me.lblStatus.Size.Width), 0, 1000))
+            sizTemp.Width = CInt(utilities.utilities.histogram(i, 0, Me.lblStatus.Size.Width, 0, STRESS_TEST_COUNT))
             With lblProgressBar
                 .Size = sizTemp
                 .Visible = True
