@@ -6,5 +6,6 @@ Module start
     Sub Main(ByVal args() As String)
         Dim frmTool As Form = CType(Activator.CreateInstance(Type.GetType("topFive." & args(0), True)), Form)
         frmTool.ShowDialog()
+        frmTool.Dispose()
     End Sub
 End Module
